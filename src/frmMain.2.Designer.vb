@@ -1,0 +1,51 @@
+Partial Class frmMain
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents lblSpeedScale As System.Windows.Forms.Label
+    Friend WithEvents lblGraphRange As System.Windows.Forms.Label
+    Friend WithEvents PBoxPelrizo As System.Windows.Forms.PictureBox
+    Friend WithEvents lblDBG As System.Windows.Forms.Label
+    Friend WithEvents tmrTemp As System.Windows.Forms.Timer
+    Friend WithEvents cmbGraphOfflineReading As System.Windows.Forms.ComboBox
+    Friend WithEvents PBoxVelneVex As System.Windows.Forms.PictureBox
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip
+    Friend WithEvents EnableTooltipHelpToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Label13 As System.Windows.Forms.Label
+    Friend WithEvents Modbus As AxMBAXPLib.AxMbaxp
+    Friend WithEvents TxtMPoles As System.Windows.Forms.TextBox
+    Friend WithEvents TxtEncPPR As System.Windows.Forms.TextBox
+    Friend WithEvents TxtSLVAddr As System.Windows.Forms.TextBox
+    Friend WithEvents TxtIMul As System.Windows.Forms.TextBox
+    Friend WithEvents TxtPFAGain As System.Windows.Forms.TextBox
+    Friend WithEvents TxtFltTimeCnst As System.Windows.Forms.TextBox
+    Friend WithEvents TxtCTrigger As System.Windows.Forms.TextBox
+    Friend WithEvents TxtCIGain As System.Windows.Forms.TextBox
+    Friend WithEvents TxtCPGain As System.Windows.Forms.TextBox
+    Friend WithEvents TxtC_Limit As System.Windows.Forms.TextBox
+    Friend WithEvents TxtDVGain As System.Windows.Forms.TextBox
+    Friend WithEvents TxtIVGain As System.Windows.Forms.TextBox
+    Friend WithEvents TxtPVGain As System.Windows.Forms.TextBox
+    Friend WithEvents TxtPDGain As System.Windows.Forms.TextBox
+    Friend WithEvents TxtPFFGain As System.Windows.Forms.TextBox
+    Friend WithEvents TxtPP_Gain As System.Windows.Forms.TextBox
+    Friend WithEvents Label14 As System.Windows.Forms.Label
+    Friend WithEvents TmrMotionTest As System.Windows.Forms.Timer
+    Friend WithEvents ChkTestMode As System.Windows.Forms.CheckBox
+    Friend WithEvents Label26 As System.Windows.Forms.Label
+    Friend WithEvents CmbSlaveAddress As System.Windows.Forms.ComboBox
+    Friend WithEvents BtnSearchAvailableSlaves As System.Windows.Forms.Button
+    Friend WithEvents Label27 As System.Windows.Forms.Label
+    Friend WithEvents TmrMsgOk As System.Windows.Forms.Timer
+    Friend WithEvents cmbAvailableSlaves As System.Windows.Forms.ComboBox
+    Friend WithEvents GrpMotion As System.Windows.Forms.GroupBox
+    Friend WithEvents Label28 As System.Windows.Forms.Label
+    Friend WithEvents CmbPollDelay As System.Windows.Forms.ComboBox
+    Friend WithEvents UserManualToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents LblHearBeat As System.Windows.Forms.Label
+    Friend WithEvents Label12 As System.Windows.Forms.Label
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents TxtMotionAcceleration As System.Windows.Forms.TextBox
+    Friend WithEvents TxtMotionSpeed As System.Windows.Forms.TextBox
+    Friend WithEvents BtnAccMinus As System.Windows.Forms.Button
+End Class
