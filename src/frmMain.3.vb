@@ -394,7 +394,10 @@ Partial Public Class frmMain
 
         Dim bmp As New Bitmap(control.Width, control.Height)
         control.DrawToBitmap(bmp, control.DisplayRectangle)
-        bmp.Save([file], System.Drawing.Imaging.ImageFormat.Jpeg)
+        ' Through a FileStream, so that Mono maps the backslashes of the path as it does for the folder.
+        Using stream As New FileStream([file], FileMode.Create)
+            bmp.Save(stream, System.Drawing.Imaging.ImageFormat.Jpeg)
+        End Using
 
     End Sub
 
