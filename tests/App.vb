@@ -143,6 +143,15 @@ Friend Module App
     End Sub
 
     ''' <summary>
+    ''' Connected to drive 1, whose present position is made its home.
+    ''' </summary>
+    Public Sub ConnectedAtHome()
+        Connected()
+        Ui(Sub() Window.BtnSetHome.PerformClick())
+        WaitForPosition(0)
+    End Sub
+
+    ''' <summary>
     ''' Enter in a box, as a user presses it.
     ''' </summary>
     Public Sub PressEnter(box As TextBox)

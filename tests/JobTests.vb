@@ -109,9 +109,7 @@ Public Class JobTests
     <Fact>
     Public Sub LiveStatusShowsAMoveAndWhereItEnds()
         Dim f As frmMain = App.Form()
-        App.Connected()
-        App.Ui(Sub() f.BtnSetHome.PerformClick())
-        App.WaitForPosition(0)
+        App.ConnectedAtHome()
         App.Ui(Sub()
                    f.TxtMotionSpeed.Text = "1000"
                    f.txtMSteps.Text = "101000"
@@ -244,9 +242,7 @@ Public Class JobTests
     <Fact>
     Public Sub TestModeMovesBackAndForthUntilUnchecked()
         Dim f As frmMain = App.Form()
-        App.Connected()
-        App.Ui(Sub() f.BtnSetHome.PerformClick())
-        App.WaitForPosition(0)
+        App.ConnectedAtHome()
         App.Ui(Sub()
                    f.TxtMotionSpeed.Text = "1000"
                    f.txtMSteps.Text = "40000"
