@@ -1,5 +1,3 @@
-Imports System.Drawing
-
 ''' <summary>
 ''' One test a job of the program, each run as a user runs it.
 ''' </summary>

@@ -5,8 +5,6 @@
 ' the points where they are not set). Everything else it only keeps.
 Imports System.Collections.ObjectModel
 Imports System.ComponentModel
-Imports System.Drawing
-Imports System.Windows.Forms
 
 Namespace System.Windows.Forms.DataVisualization.Charting
 

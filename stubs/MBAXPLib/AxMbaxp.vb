@@ -10,7 +10,6 @@ Imports System.ComponentModel
 Imports System.IO
 Imports System.Runtime.InteropServices
 Imports System.Threading
-Imports System.Windows.Forms
 
 Namespace MBAXPLib
 
