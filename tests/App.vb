@@ -53,9 +53,10 @@ Friend Module App
     End Sub
 
     ''' <summary>
-    ''' Ends the program, whatever dialog it shows, and the drive line, once the tests are done.
+    ''' Ends the drive line and the program, whatever dialog it shows, once the tests are done.
     ''' </summary>
     Private Sub Finish(sender As Object, e As EventArgs)
+        Line.Kill()
         If Program.IsAlive Then
             Window.BeginInvoke(New Action(Sub()
                                               For Each dialog As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) f IsNot Window).ToList()
@@ -65,7 +66,6 @@ Friend Module App
                                           End Sub))
             Program.Join(10000)
         End If
-        Line.Kill()
     End Sub
 
     ''' <summary>
