@@ -13,10 +13,10 @@ Partial Public Class frmMain
     Private Sub btnConnect_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnConnect.Click
 
         'selection from comport combobox
-        Select Case CByte(Val(Mid(cmbComPorts.SelectedItem.ToString(), 4)))
+        Select Case CByte(Val(Mid(Convert.ToString(cmbComPorts.SelectedItem), 4)))
             ' Mid(...,4) takes the text after "COM", and Val reads its leading digits. A number
             ' above 255 makes CByte throw. Numbers outside 1–32 leave Connection unchanged. If no
-            ' port is selected, SelectedItem is Nothing and ToString throws.
+            ' port is selected, SelectedItem is Nothing, which Convert.ToString turns into "", so 0.
             Case 1
                 Modbus.Connection = enumConnection.cnCOM1
             Case 2
@@ -114,7 +114,7 @@ Partial Public Class frmMain
         grpParams.Enabled = True
 
 
-        LastComPort = Val(Mid(cmbComPorts.SelectedItem.ToString(), 4))
+        LastComPort = Val(Mid(Convert.ToString(cmbComPorts.SelectedItem), 4))
         lblDBG.Visible = True
 
         'read all parameters

@@ -436,11 +436,11 @@ Partial Public Class frmMain
     ''' </summary>
     Private Sub cmbComPorts_Click(sender As Object, e As EventArgs) Handles cmbComPorts.Click
         Dim _pname As String
-        _pname = cmbComPorts.SelectedItem.ToString
+        _pname = Convert.ToString(cmbComPorts.SelectedItem)
         RefreshPorts()
         If cmbComPorts.Items.Contains(_pname) Then
             cmbComPorts.SelectedItem = _pname
-        Else
+        ElseIf cmbComPorts.Items.Count > 0 Then
             cmbComPorts.SelectedIndex = 0
         End If
     End Sub

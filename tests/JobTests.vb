@@ -35,6 +35,16 @@ Public Class JobTests
         App.Ui(Sub() f.btnConnect.PerformClick())
         Assert.Equal("No Connection", App.Ui(Function() f.lblStatus.Text))
         Assert.False(App.Ui(Function() f.Modbus.IsConnected()))
+
+        ' With no port selected, a click on the list selects the first port, and Connect keeps the link's port.
+        App.Ui(Sub() f.cmbComPorts.SelectedIndex = -1)
+        App.Ui(Sub() GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.cmbComPorts, {EventArgs.Empty}))
+        Assert.Equal(0, App.Ui(Function() f.cmbComPorts.SelectedIndex))
+        App.Ui(Sub()
+                   f.cmbComPorts.SelectedIndex = -1
+                   f.btnConnect.PerformClick()
+               End Sub)
+        Assert.Equal("Connected", App.Ui(Function() f.lblStatus.Text))
     End Sub
 
     <Fact>
