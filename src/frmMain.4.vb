@@ -228,6 +228,10 @@ Partial Public Class frmMain
             Exit Sub
         End If
 
+        ' Each box is clamped by its Validated handler first, as the menu takes no focus from the
+        ' box being edited, so every value fits its register.
+        ValidateChildren()
+
         ' The groups stay disabled while the writes run on the UI thread, so values cannot be
         ' edited between the compare and the send.
         grpParams.Enabled = False
@@ -336,7 +340,7 @@ Partial Public Class frmMain
 
         ' Register 11 packs two bytes: PFA gain in the low byte, input multiplier in the high
         ' byte, for example 5 and 2 give 0x0205 = 517. Only the first two of the three bytes are
-        ' read. A text whose value is outside 0 to 255 throws on the Byte assignment.
+        ' read. Both boxes were clamped to 0 to 255 above, so each fits its byte.
         ReDim OneByteArray(2)
         OneByteArray(0) = Val(TxtPFAGain.Text)
         OneByteArray(1) = Val(TxtIMul.Text)

@@ -87,10 +87,20 @@ Public Class JobTests
             App.PressEnter(f.TxtPP_Gain)
             Assert.Equal("C trigger Written", App.Ui(Function() f.StatusBar.Text))
             App.WaitUntil(Function() PP_Gain = 32000 AndAlso C_Trigger = 600, "the drive's new values")
+
+            ' The menu takes no focus, so the boxes are clamped when it writes them.
+            App.Ui(Sub()
+                       f.TxtPDGain.Text = "40000"
+                       f.TxtPFAGain.Text = "300"
+                       f.WriteParametersToDriveToolStripMenuItem.PerformClick()
+                   End Sub)
+            App.WaitUntil(Function() PD_Gain = 32000 AndAlso PFA_Gain_n_I_Mul = &H2FF, "PD gain 32000 and PFA gain 255")
         Finally
             App.Ui(Sub()
                        f.TxtPP_Gain.Text = "30"
                        f.TxtCTrigger.Text = "500"
+                       f.TxtPDGain.Text = "20"
+                       f.TxtPFAGain.Text = "5"
                    End Sub)
             App.Ui(Sub() f.WriteParametersToDriveToolStripMenuItem.PerformClick())
         End Try
