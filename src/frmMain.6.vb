@@ -200,6 +200,7 @@ Partial Public Class frmMain
             e.KeyChar = ""
         End If
         If Asc(e.KeyChar) = 13 Then ' 13 = Carriage Return
+            TxtMotionSpeed_Validated(Nothing, Nothing)
             ' When the link is down Enter sends nothing, but the text is still selected below.
             If Modbus.IsConnected Then
                 ' Handle 2 stays disabled from before this write until WaitForSendOk returns. Keep
@@ -209,8 +210,7 @@ Partial Public Class frmMain
                 ' its single register is filled and sent once.
                 X = Modbus.PresetSingleRegister(5, Current_Slave_ID, &H2000, &H1)
                 ' Speed is integer-divided by 14 before it goes into the register: 4000 gives 285,
-                ' 1000 gives 71, and anything under 14 gives 0. The text is read as it stands; the
-                ' 15 to 4000 clamp runs only in TxtMotionSpeed_Validated.
+                ' 1000 gives 71; the text was clamped to 15 to 4000 above, so 15 gives 1.
                 Modbus.Register(5, 0) = Val(ValidateTextbox(TxtMotionSpeed.Text)) \ 14
                 Modbus.UpdateOnce(5)
                 WaitForSendOk(5)
@@ -224,6 +224,7 @@ Partial Public Class frmMain
             e.KeyChar = ""
         End If
         If Asc(e.KeyChar) = 13 Then ' 13 = Carriage Return
+            TxtMotionAcceleration_Validated(Nothing, Nothing)
             ' When the link is down nothing is sent; the text is still selected below.
             If Modbus.IsConnected Then
                 Modbus.UpdateDisable(2)

@@ -227,12 +227,16 @@ Public Class JobTests
         App.WaitUntil(Function() f.Modbus.Register(2, 0) = 279 AndAlso f.Modbus.Register(2, 1) = 490, "speed 3900 / 14 and acceleration 490")
 
         App.Ui(Sub()
-                   f.TxtMotionSpeed.Text = "1000"
-                   f.TxtMotionAcceleration.Text = "200"
+                   f.TxtMotionSpeed.Text = "5000"
+                   f.TxtMotionAcceleration.Text = "600"
                End Sub)
         App.PressEnter(f.TxtMotionSpeed)
         App.PressEnter(f.TxtMotionAcceleration)
-        App.WaitUntil(Function() f.Modbus.Register(2, 0) = 71 AndAlso f.Modbus.Register(2, 1) = 200, "speed 1000 \ 14 and acceleration 200")
+        App.WaitUntil(Function() f.Modbus.Register(2, 0) = 285 AndAlso f.Modbus.Register(2, 1) = 500, "speed 4000 \ 14 and acceleration 500")
+        App.Ui(Sub()
+                   f.TxtMotionSpeed.Text = "1000"
+                   f.TxtMotionAcceleration.Text = "200"
+               End Sub)
     End Sub
 
     <Fact>
