@@ -32,18 +32,21 @@ Partial Public Class frmMain
         ' Writes happen only when connected, MotionStatus is 4 and the form is not closing; And
         ' evaluates every operand, so IsConnected always runs.
         If IsConnected() And MotionStatus = 4 And Not FormCLosingFlag Then
+            ' Both boxes are clamped as when they are left, so each value fits its register.
+            TxtMotionSpeed_Validated(Nothing, Nothing)
+            TxtMotionAcceleration_Validated(Nothing, Nothing)
             ' Each register takes the same steps on handle 5: preset one register at the address,
             ' fill Register(5, 0), send once, then block in WaitForSendOk. The steps run in
             ' sequence whatever WaitForSendOk returns.
             X = Modbus.PresetSingleRegister(5, Current_Slave_ID, 8192, 1)
-            ' Speed is sent as the text value divided by 14 with integer division: 7000 gives 500
-            ' and 100 gives 7, and from 458752 up the result no longer fits a Short.
+            ' Speed is sent as the text value, 15 to 4000, divided by 14 with integer division:
+            ' 4000 gives 285 and 100 gives 7.
             Modbus.Register(5, 0) = CShort(CInt(Val(ValidateTextbox(TxtMotionSpeed.Text)) \ 14))
             Modbus.UpdateOnce(5)
             WaitForSendOk(5)
 
             X = Modbus.PresetSingleRegister(5, Current_Slave_ID, 8193, 1)
-            ' Acceleration is sent unscaled and must fit a Short, -32768 to 32767.
+            ' Acceleration is sent unscaled, 0 to 500.
             Modbus.Register(5, 0) = CShort(Val(ValidateTextbox(TxtMotionAcceleration.Text)))
             Modbus.UpdateOnce(5)
             WaitForSendOk(5)

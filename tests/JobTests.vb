@@ -206,6 +206,16 @@ Public Class JobTests
         App.WaitForPosition(-2500)
         App.Ui(Sub() f.btnGoHome.PerformClick())
         App.WaitForPosition(0)
+
+        ' A move sends the speed and acceleration clamped, as their boxes clamp them.
+        App.Ui(Sub()
+                   f.TxtMotionSpeed.Text = "500000"
+                   f.TxtMotionAcceleration.Text = "40000"
+                   f.btnM100.PerformClick()
+               End Sub)
+        App.WaitForPosition(100)
+        Assert.Equal({"4000", "500"}, App.Ui(Function() {f.TxtMotionSpeed.Text, f.TxtMotionAcceleration.Text}))
+        App.WaitUntil(Function() f.Modbus.Register(2, 0) = 285 AndAlso f.Modbus.Register(2, 1) = 500, "speed 4000 \ 14 and acceleration 500")
     End Sub
 
     <Fact>
