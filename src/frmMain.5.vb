@@ -153,18 +153,18 @@ Partial Public Class frmMain
 
     ''' <summary>
     ''' Relative move. With test mode on, it waits for MotionStatus to return to 4, optionally flips
-    ''' the sign of txtMSteps and calls itself again, repeating until test mode is cleared, the link
-    ''' is no longer connected or the form closes.
+    ''' the sign of txtMSteps and moves again, repeating until test mode is cleared, the link is no
+    ''' longer connected or the form closes.
     ''' </summary>
     Private Sub btnMCommand_Click(sender As Object, e As EventArgs) Handles btnMCommand.Click
         DoMotionAbsoluteFlag = False
         DoMotion(ValidateTextbox(txtMSteps.Text))
         On Error Resume Next
-        If ChkTestMode.Checked And Not FormCLosingFlag Then
+        Do While ChkTestMode.Checked And Not FormCLosingFlag
             Thread.Sleep(100)
             While True
                 Application.DoEvents()
-                If FormCLosingFlag Then
+                If FormCLosingFlag Or Not ChkTestMode.Checked Then
                     Exit While
                 End If
                 If MotionStatus = 4 Then Exit While
@@ -174,9 +174,11 @@ Partial Public Class frmMain
                 ' Flips the step text in place: "500" becomes "-500", then back to "500" on the
                 ' next pass.
                 If ChkTestPlusMinus.Checked Then txtMSteps.Text = Val(txtMSteps.Text) * -1
-                If IsConnected() Then btnMCommand_Click(Nothing, Nothing)
+                If Not IsConnected() Then Exit Do
+                DoMotionAbsoluteFlag = False
+                DoMotion(ValidateTextbox(txtMSteps.Text))
             End If
-        End If
+        Loop
     End Sub
 
     Private Sub btnNegM_Click(sender As Object, e As EventArgs) Handles btnNegM.Click
