@@ -538,6 +538,7 @@ Partial Public Class frmMain
             Chart1.Visible = True
             GrpMotion.Visible = True
             grpStreamData.Visible = True
+            chkEnableGraph.Visible = True
             cmbGraphOfflineReading.Visible = True
             btnSaveGraph.Visible = True
             ChkShowCurrent.Visible = True
