@@ -263,9 +263,8 @@ Partial Public Class frmMain
 
                 'added display of the encoder degrees
                 If EncoderCounts >= 4000 Then   'since the ENC_PPR is seldomly changed this line is just a formality
-                    ' 0.09 is 360/4000, so the degrees are exact only when EncoderCounts is 4000.
-                    ' Example: 1000 counts shows 90°.
-                    lblEncoderDegrees.Text = CStr(0.09 * Encoder) & "°"
+                    ' A turn of EncoderCounts counts is 360°. Example: 1000 of 4000 counts shows 90°.
+                    lblEncoderDegrees.Text = CStr(360 * Encoder / EncoderCounts) & "°"
                 End If
 
             Else 'change only every second stream so the modbus doesn't buffer flood stop the update
@@ -392,11 +391,12 @@ Partial Public Class frmMain
     ''' </summary>
     Public Sub ControlBmpToFile(ByVal control As Control, ByVal [file] As String)
 
-        Dim bmp As New Bitmap(control.Width, control.Height)
-        control.DrawToBitmap(bmp, control.DisplayRectangle)
-        ' Through a FileStream, so that Mono maps the backslashes of the path as it does for the folder.
-        Using stream As New FileStream([file], FileMode.Create)
-            bmp.Save(stream, System.Drawing.Imaging.ImageFormat.Jpeg)
+        Using bmp As New Bitmap(control.Width, control.Height)
+            control.DrawToBitmap(bmp, control.DisplayRectangle)
+            ' Through a FileStream, so that Mono maps the backslashes of the path as it does for the folder.
+            Using stream As New FileStream([file], FileMode.Create)
+                bmp.Save(stream, System.Drawing.Imaging.ImageFormat.Jpeg)
+            End Using
         End Using
 
     End Sub

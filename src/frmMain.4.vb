@@ -383,6 +383,8 @@ Partial Public Class frmMain
                 StatusBar.Text = "Slave Address Written"
             Else
                 StatusBar.Text = "Slave Address Write Error"
+                ' The drive keeps its address, and the form stays with it.
+                Current_Slave_ID = CmbSlaveAddress.SelectedIndex + 1
             End If
             ' Combo index 0 stands for address 1.
             CmbSlaveAddress.SelectedIndex = Current_Slave_ID - 1

@@ -184,8 +184,8 @@ Partial Public Class frmMain
     Private Sub btnNegM_Click(sender As Object, e As EventArgs) Handles btnNegM.Click
         ChkTestMode.Checked = False
         DoMotionAbsoluteFlag = False
-        ' Prefixes a minus sign to the step text for a move in the opposite direction.
-        DoMotion("-" & ValidateTextbox(txtMSteps.Text))
+        ' Negates the step count for a move in the opposite direction, so -500 moves 500.
+        DoMotion(-ValidateTextbox(txtMSteps.Text))
     End Sub
 
     Private Sub btnM100_Click(sender As Object, e As EventArgs) Handles btnM100.Click

@@ -1309,7 +1309,7 @@ Partial Class frmMain
         '
         'SaveDlg
         '
-        Me.SaveDlg.DefaultExt = "sc2"
+        Me.SaveDlg.DefaultExt = "rht"
         Me.SaveDlg.FileName = "*.rht"
         Me.SaveDlg.ShowHelp = True
         '
