@@ -184,8 +184,9 @@ Partial Public Class frmMain
     Private Sub btnNegM_Click(sender As Object, e As EventArgs) Handles btnNegM.Click
         ChkTestMode.Checked = False
         DoMotionAbsoluteFlag = False
-        ' Negates the step count for a move in the opposite direction, so -500 moves 500.
-        DoMotion(-ValidateTextbox(txtMSteps.Text))
+        ' Negates the step count for a move in the opposite direction, so -500 moves 500; as in
+        ' txtMSteps_Validated, the count stays within the Integer range.
+        DoMotion(Math.Min(-ValidateTextbox(txtMSteps.Text), Integer.MaxValue))
     End Sub
 
     Private Sub btnM100_Click(sender As Object, e As EventArgs) Handles btnM100.Click
