@@ -200,14 +200,13 @@ Partial Public Class frmMain
         If (e.handle = 2) Then
             '6=d1 current Target Position Command 15:0 in Pulses Current Target Position Command 31:16 in Pulses
             LastSlaveId = Current_Slave_ID
-            'the offsets are cast into CDbl() because NBC doesn't handle early evaluation of constants very well
-            MotionStatus = Val(CStr(Modbus.Register(2, CDbl(4)))) '4 D1 Go Go - 1 = RUN 2 = STOP 3 = E-STOP 4 = IDLE
-            PosError = Val(CStr(Modbus.Register(2, CDbl(5)))) '5 Current Position Error in Pulse Counts
+            MotionStatus = Modbus.Register(2, 4) '4 D1 Go Go - 1 = RUN 2 = STOP 3 = E-STOP 4 = IDLE
+            PosError = Modbus.Register(2, 5) '5 Current Position Error in Pulse Counts
 
             ' Register 7 is the high word and register 6 the low word. The And 65535 mask keeps a
             ' negative low value from spreading its sign bits over the high word. Example: 7=1,
             ' 6=-1 gives 65536 Or 65535 = 131071.
-            CurrentPosition = CLng(Val(Modbus.Register(2, CDbl(7)))) << 16 Or CLng(Val(Modbus.Register(2, CDbl(6)))) And 65535 '6 Current Position command in Pulse counts
+            CurrentPosition = CLng(Modbus.Register(2, 7)) << 16 Or Modbus.Register(2, 6) And 65535 '6 Current Position command in Pulse counts
             'Error MsgBox : Does not translate to 4000 when the "Current Position" goes to 4000 from 0 !?
             'temporary solution
             'Start
@@ -218,9 +217,9 @@ Partial Public Class frmMain
             End If
             'End 
 
-            Speed = Val(CStr(Modbus.Register(2, CDbl(9)))) * 28.6 '9 Current Speed
-            Encoder = Val(CStr(Modbus.Register(2, CDbl(8)))) '8 A0 Current Encoder Value (0-EncoderCounts 0)
-            Current = Val(CStr(Modbus.Register(2, CDbl(10))) * 3.90625) '10 A1 Motor Booster Current Current
+            Speed = Modbus.Register(2, 9) * 28.6 '9 Current Speed
+            Encoder = Modbus.Register(2, 8) '8 A0 Current Encoder Value (0-EncoderCounts 0)
+            Current = Modbus.Register(2, 10) * 3.90625 '10 A1 Motor Booster Current Current
 
             'while motor is turning - change appearence of D1 button "STOP" mode
             If (PreviousMotionStatus <> MotionStatus) Then
@@ -333,7 +332,7 @@ Partial Public Class frmMain
             End If
 
             'detect drive error and report
-            If Val(CStr(Modbus.Register(2, CDbl(12)))) = 4 Then 'drive has error
+            If Modbus.Register(2, 12) = 4 Then 'drive has error
                 ' In register 12, only the value 4 counts as a drive error.
                 ErrorState = True
             Else
