@@ -1,9 +1,6 @@
 Module GlobalVars
 
     Public comm As New CommManager()
-    ''' <summary>
-    ''' X receives the status of each request call and is overwritten by the next call.
-    ''' </summary>
     Public X As Long, Y As Long, fnum As Long, Z As Long, a As Long
     Public I As ULong
 

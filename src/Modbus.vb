@@ -30,14 +30,6 @@ Module Modbus
         Return frmMain.Modbus.ForceSingleCoil(handle, slave, address, rate)
     End Function
 
-    Public Sub set_Register(handle As Integer, index As Integer, value As Short)
-        frmMain.Modbus.Register(handle, index) = value
-    End Sub
-
-    Public Sub set_Coil(handle As Integer, index As Integer, value As Boolean)
-        frmMain.Modbus.Coil(handle, index) = value
-    End Sub
-
     Public Sub UpdateEnable(handle As Integer)
         frmMain.Modbus.UpdateEnable(handle)
     End Sub

@@ -38,8 +38,8 @@ Partial Public Class frmMain
             ' A write follows this pattern: define the request, load the value into index 0, send
             ' it once, then wait. The read groups are paused so the write is not mixed with
             ' polling, and they are re-enabled whether or not it was acknowledged.
-            X = CLng(PresetSingleRegister(WriteHoldingSingleGroup, Current_Slave_ID, 8196&, 1&))
-            set_Register(WriteHoldingSingleGroup, 0&, 5&)
+            PresetSingleRegister(WriteHoldingSingleGroup, Current_Slave_ID, 8196, 1)
+            Modbus.Register(WriteHoldingSingleGroup, 0) = 5
             UpdateOnce(WriteHoldingSingleGroup)
             WaitForSendOk(WriteHoldingSingleGroup)
             UpdateEnable(HoldingReadGroup)
@@ -70,8 +70,8 @@ Partial Public Class frmMain
             'Make sure any changes in the dropdown list of slave addresses are immediately reflected to other modbus commands
             Current_Slave_ID = CByte(CmbSlaveAddress.SelectedIndex + 1)
 
-            X = CLng(ReadHoldingRegisters(1, Current_Slave_ID, 0&, 15, 500))
-            X = CLng(ReadHoldingRegisters(2, Current_Slave_ID, 8192, 13, RefreshDelay))
+            ReadHoldingRegisters(1, Current_Slave_ID, 0, 15, 500)
+            ReadHoldingRegisters(2, Current_Slave_ID, 8192, 13, RefreshDelay)
 
             ' Zeroing first means no values from the previous drive stay on screen before the new
             ' read.
@@ -178,7 +178,7 @@ Partial Public Class frmMain
 
                 ' Reads one register at 8197 on group 20 only to see whether the address answers.
                 ' The value is not used.
-                X = CLng(ReadHoldingRegisters(20, CByte(SlaveAddress), 8197, 1, 1))
+                ReadHoldingRegisters(20, SlaveAddress, 8197, 1, 1)
                 UpdateOnce(20)
                 lblSlaveSearchDisplay.Text = "Query Slave Add. " + SlaveAddress.ToString
                 If (WaitForSendOk(20) = True) Then
@@ -253,7 +253,7 @@ Partial Public Class frmMain
 
             UpdateDisable(2)
 
-            X = CLng(ReadHoldingRegisters(2, Current_Slave_ID, 8192, 13, RefreshDelay))
+            ReadHoldingRegisters(2, Current_Slave_ID, 8192, 13, RefreshDelay)
 
             UpdateEnable(2)
 
@@ -283,8 +283,8 @@ Partial Public Class frmMain
                 UpdateDisable(HoldingReadAllGroup)
                 ' The read groups are paused so the coil write goes out on its own. It is sent to
                 ' Current_Slave_ID.
-                X = CLng(ForceSingleCoil(DigitalGroup, Current_Slave_ID, 0, &HA))
-                set_Coil(DigitalGroup, 0&, 0&)
+                ForceSingleCoil(DigitalGroup, Current_Slave_ID, 0, &HA)
+                Modbus.Coil(DigitalGroup, 0) = False
                 UpdateOnce(DigitalGroup)
                 WaitForSendOk(DigitalGroup)
 
@@ -301,8 +301,8 @@ Partial Public Class frmMain
                 ' that address.
                 Current_Slave_ID = 1
                 LastSlaveId = 1
-                X = CLng(ReadHoldingRegisters(WriteHoldingSingleGroup, Current_Slave_ID, 0&, 15, 500))
-                X = CLng(ReadHoldingRegisters(HoldingReadGroup, Current_Slave_ID, Start_position, 13, RefreshDelay))
+                ReadHoldingRegisters(WriteHoldingSingleGroup, Current_Slave_ID, 0, 15, 500)
+                ReadHoldingRegisters(HoldingReadGroup, Current_Slave_ID, Start_position, 13, RefreshDelay)
 
                 UpdateOnce(WriteHoldingSingleGroup)
                 UpdateEnable(HoldingReadGroup)
@@ -331,10 +331,10 @@ Partial Public Class frmMain
         If (IsConnected() = True) Then 'Check Connection
 
             UpdateDisable(HoldingReadGroup)
-            X = CLng(PresetSingleRegister(WriteHoldingSingleGroup, Current_Slave_ID, Motion_Speed, 1&))
+            PresetSingleRegister(WriteHoldingSingleGroup, Current_Slave_ID, Motion_Speed, 1)
             ' Example: a speed of 1400 is sent as 1400 / 14 = 100. CShort rounds, so 1000 is sent
             ' as 71.
-            set_Register(WriteHoldingSingleGroup, 0&, CShort((Val(ValidateTextbox(TxtMotionSpeed.Text))) / 14))
+            Modbus.Register(WriteHoldingSingleGroup, 0) = CShort((Val(ValidateTextbox(TxtMotionSpeed.Text))) / 14)
             UpdateOnce(WriteHoldingSingleGroup)
             WaitForSendOk(WriteHoldingSingleGroup)
             UpdateEnable(HoldingReadGroup)
@@ -353,8 +353,8 @@ Partial Public Class frmMain
         If (IsConnected() = True) Then 'Check Connection
 
             UpdateDisable(HoldingReadGroup)
-            X = CLng(PresetSingleRegister(WriteHoldingSingleGroup, Current_Slave_ID, Motion_Speed, 1&))
-            set_Register(WriteHoldingSingleGroup, 0&, CShort((Val(ValidateTextbox(TxtMotionSpeed.Text))) / 14))
+            PresetSingleRegister(WriteHoldingSingleGroup, Current_Slave_ID, Motion_Speed, 1)
+            Modbus.Register(WriteHoldingSingleGroup, 0) = CShort((Val(ValidateTextbox(TxtMotionSpeed.Text))) / 14)
             UpdateOnce(WriteHoldingSingleGroup)
             WaitForSendOk(WriteHoldingSingleGroup)
             UpdateEnable(HoldingReadGroup)
@@ -375,8 +375,8 @@ Partial Public Class frmMain
         If (IsConnected() = True) Then 'Check Connection
 
             UpdateDisable(HoldingReadGroup)
-            X = CLng(PresetSingleRegister(WriteHoldingSingleGroup, Current_Slave_ID, Motion_Acceleration, 1&))
-            set_Register(WriteHoldingSingleGroup, 0&, CShort(Val(ValidateTextbox(TxtMotionAcceleration.Text))))
+            PresetSingleRegister(WriteHoldingSingleGroup, Current_Slave_ID, Motion_Acceleration, 1)
+            Modbus.Register(WriteHoldingSingleGroup, 0) = CShort(Val(ValidateTextbox(TxtMotionAcceleration.Text)))
             UpdateOnce(WriteHoldingSingleGroup)
             WaitForSendOk(WriteHoldingSingleGroup)
             UpdateEnable(HoldingReadGroup)
@@ -395,8 +395,8 @@ Partial Public Class frmMain
         If (IsConnected() = True) Then 'Check Connection
 
             UpdateDisable(HoldingReadGroup)
-            X = CLng(PresetSingleRegister(WriteHoldingSingleGroup, Current_Slave_ID, Motion_Acceleration, 1&))
-            set_Register(WriteHoldingSingleGroup, 0&, CShort(Val(ValidateTextbox(TxtMotionAcceleration.Text))))
+            PresetSingleRegister(WriteHoldingSingleGroup, Current_Slave_ID, Motion_Acceleration, 1)
+            Modbus.Register(WriteHoldingSingleGroup, 0) = CShort(Val(ValidateTextbox(TxtMotionAcceleration.Text)))
             UpdateOnce(WriteHoldingSingleGroup)
             WaitForSendOk(WriteHoldingSingleGroup)
             UpdateEnable(HoldingReadGroup)
@@ -409,8 +409,8 @@ Partial Public Class frmMain
 
             UpdateDisable(HoldingReadGroup)
             ' Stop writes 2 to Start_Stop; E-stop uses 3 and reset uses 4.
-            X = CLng(PresetSingleRegister(WriteHoldingSingleGroup, Current_Slave_ID, Start_Stop, 1&))
-            set_Register(WriteHoldingSingleGroup, 0&, 2&)
+            PresetSingleRegister(WriteHoldingSingleGroup, Current_Slave_ID, Start_Stop, 1)
+            Modbus.Register(WriteHoldingSingleGroup, 0) = 2
             UpdateOnce(WriteHoldingSingleGroup)
             WaitForSendOk(WriteHoldingSingleGroup)
             UpdateEnable(HoldingReadGroup)
@@ -426,8 +426,8 @@ Partial Public Class frmMain
 
 
                 UpdateDisable(HoldingReadGroup)
-                X = CLng(PresetSingleRegister(WriteHoldingSingleGroup, Current_Slave_ID, Start_Stop, 1&))
-                set_Register(WriteHoldingSingleGroup, 0&, 3&)
+                PresetSingleRegister(WriteHoldingSingleGroup, Current_Slave_ID, Start_Stop, 1)
+                Modbus.Register(WriteHoldingSingleGroup, 0) = 3
                 UpdateOnce(WriteHoldingSingleGroup)
                 If (WaitForSendOk(WriteHoldingSingleGroup) = True) Then
                     BtnEStop.Text = "Start Drive"
@@ -453,8 +453,8 @@ Partial Public Class frmMain
         TxtMotionAcceleration.Text = 200
         Dim SpeedReset As Boolean = False
 
-        X = CLng(PresetSingleRegister(WriteHoldingSingleGroup, Current_Slave_ID, Motion_Speed_feedback, 1&))
-        set_Register(WriteHoldingSingleGroup, 0&, CShort(0))
+        PresetSingleRegister(WriteHoldingSingleGroup, Current_Slave_ID, Motion_Speed_feedback, 1)
+        Modbus.Register(WriteHoldingSingleGroup, 0) = 0
         UpdateOnce(WriteHoldingSingleGroup)
         If (WaitForSendOk(WriteHoldingSingleGroup) = True) Then
             SpeedReset = True
@@ -464,8 +464,8 @@ Partial Public Class frmMain
         ' The two sleeps block the UI for about a second in total.
         Thread.Sleep(500)
 
-        X = CLng(PresetSingleRegister(WriteHoldingSingleGroup, Current_Slave_ID, Start_Stop, 1&))
-        set_Register(WriteHoldingSingleGroup, 0&, 4&)
+        PresetSingleRegister(WriteHoldingSingleGroup, Current_Slave_ID, Start_Stop, 1)
+        Modbus.Register(WriteHoldingSingleGroup, 0) = 4
         UpdateOnce(WriteHoldingSingleGroup)
         If (WaitForSendOk(WriteHoldingSingleGroup) = True) And (SpeedReset = True) Then
             ErrorState = False

@@ -136,10 +136,10 @@ Partial Public Class frmMain
 
         ' Channel 1 polls the 15 parameter registers 0 to 14 every 500, which are the addresses
         ' btnWriteParams writes to. Channel 2 polls 13 registers from 0x2000 at the poll delay.
-        X = Modbus.ReadHoldingRegisters(1, Current_Slave_ID, 0, 15, 500)
+        Modbus.ReadHoldingRegisters(1, Current_Slave_ID, 0, 15, 500)
         Modbus.UpdateEnable(1)
 
-        X = Modbus.ReadHoldingRegisters(2, Current_Slave_ID, &H2000, 13, RefreshDelay)
+        Modbus.ReadHoldingRegisters(2, Current_Slave_ID, &H2000, 13, RefreshDelay)
         Modbus.UpdateEnable(2)
 
         btnConnect.Select()
@@ -192,12 +192,12 @@ Partial Public Class frmMain
         ' delay.
         Current_Slave_ID = 3
 
-        X = Modbus.ReadHoldingRegisters(1, Current_Slave_ID, 0, 15, 500)
+        Modbus.ReadHoldingRegisters(1, Current_Slave_ID, 0, 15, 500)
         Modbus.UpdateEnable(1)
 
         RefreshDelay = 10
 
-        X = Modbus.ReadHoldingRegisters(2, Current_Slave_ID, &H2000, 13, RefreshDelay)
+        Modbus.ReadHoldingRegisters(2, Current_Slave_ID, &H2000, 13, RefreshDelay)
         Modbus.UpdateEnable(2)
     End Sub
     ''' <summary>
@@ -254,14 +254,14 @@ Partial Public Class frmMain
         ' a leading space or "05" also triggers a write.
         If TxtPP_Gain.Text <> CStr(PP_Gain) Then
             Thread.Sleep(Tim)
-            X = Modbus.PresetSingleRegister(6, Current_Slave_ID, 0, 10)
+            Modbus.PresetSingleRegister(6, Current_Slave_ID, 0, 10)
             Modbus.Register(6, 0) = Val(ValidateTextbox(TxtPP_Gain.Text))
             Modbus.UpdateOnce(6)
             If WaitForSendOk(6) Then StatusBar.Text = "PP Gain Written" Else StatusBar.Text = "PP Gain Write Error"
         End If
         If TxtPFFGain.Text <> CStr(PFF_Gain) Then
             Thread.Sleep(Tim)
-            X = Modbus.PresetSingleRegister(6, Current_Slave_ID, 1, 10)
+            Modbus.PresetSingleRegister(6, Current_Slave_ID, 1, 10)
             Modbus.Register(6, 0) = Val(ValidateTextbox(TxtPFFGain.Text))
             Modbus.UpdateOnce(6)
             If WaitForSendOk(6) Then StatusBar.Text = "PPF Gain Written" Else StatusBar.Text = "PPF Gain Write Error"
@@ -269,7 +269,7 @@ Partial Public Class frmMain
 
         If TxtPDGain.Text <> CStr(PD_Gain) Then
             Thread.Sleep(Tim)
-            X = Modbus.PresetSingleRegister(6, Current_Slave_ID, 2, 10)
+            Modbus.PresetSingleRegister(6, Current_Slave_ID, 2, 10)
             Modbus.Register(6, 0) = Val(ValidateTextbox(TxtPDGain.Text))
             Modbus.UpdateOnce(6)
             If WaitForSendOk(6) Then StatusBar.Text = "PD Gain Written" Else StatusBar.Text = "PD Gain Write Error"
@@ -277,7 +277,7 @@ Partial Public Class frmMain
 
         If TxtPVGain.Text <> CStr(PV_Gain) Then
             Thread.Sleep(Tim)
-            X = Modbus.PresetSingleRegister(6, Current_Slave_ID, 3, 10)
+            Modbus.PresetSingleRegister(6, Current_Slave_ID, 3, 10)
             Modbus.Register(6, 0) = Val(ValidateTextbox(TxtPVGain.Text))
             Modbus.UpdateOnce(6)
             If WaitForSendOk(6) Then StatusBar.Text = "PV Gain Written" Else StatusBar.Text = "PV Gain Write Error"
@@ -285,7 +285,7 @@ Partial Public Class frmMain
 
         If TxtIVGain.Text <> CStr(IV_Gain) Then
             Thread.Sleep(Tim)
-            X = Modbus.PresetSingleRegister(6, Current_Slave_ID, 4, 10)
+            Modbus.PresetSingleRegister(6, Current_Slave_ID, 4, 10)
             Modbus.Register(6, 0) = Val(ValidateTextbox(TxtIVGain.Text))
             Modbus.UpdateOnce(6)
             If WaitForSendOk(6) Then StatusBar.Text = "IV Gain Written" Else StatusBar.Text = "IV Gain Write Error"
@@ -293,7 +293,7 @@ Partial Public Class frmMain
 
         If TxtDVGain.Text <> CStr(DV_Gain) Then
             Thread.Sleep(Tim)
-            X = Modbus.PresetSingleRegister(6, Current_Slave_ID, 5, 10)
+            Modbus.PresetSingleRegister(6, Current_Slave_ID, 5, 10)
             Modbus.Register(6, 0) = Val(ValidateTextbox(TxtDVGain.Text))
             Modbus.UpdateOnce(6)
             If WaitForSendOk(6) Then StatusBar.Text = "DV Gain Written" Else StatusBar.Text = "DV Gain Write Error"
@@ -301,7 +301,7 @@ Partial Public Class frmMain
 
         If TxtC_Limit.Text <> CStr(C_Limit) Then
             Thread.Sleep(Tim)
-            X = Modbus.PresetSingleRegister(6, Current_Slave_ID, 6, 10)
+            Modbus.PresetSingleRegister(6, Current_Slave_ID, 6, 10)
             Modbus.Register(6, 0) = Val(ValidateTextbox(TxtC_Limit.Text))
             Modbus.UpdateOnce(6)
             If WaitForSendOk(6) Then StatusBar.Text = "C_Limit Written" Else StatusBar.Text = "C_Limit Write Error"
@@ -309,14 +309,14 @@ Partial Public Class frmMain
 
         If TxtCPGain.Text <> CStr(CP_Gain) Then
             Thread.Sleep(Tim)
-            X = Modbus.PresetSingleRegister(6, Current_Slave_ID, 7, 10)
+            Modbus.PresetSingleRegister(6, Current_Slave_ID, 7, 10)
             Modbus.Register(6, 0) = Val(ValidateTextbox(TxtCPGain.Text))
             Modbus.UpdateOnce(6)
             If WaitForSendOk(6) Then StatusBar.Text = "CP Gain Written" Else StatusBar.Text = "CP Gain Write Error"
         End If
         If TxtCIGain.Text <> CStr(CI_Gain) Then
             Thread.Sleep(Tim)
-            X = Modbus.PresetSingleRegister(6, Current_Slave_ID, 8, 10)
+            Modbus.PresetSingleRegister(6, Current_Slave_ID, 8, 10)
             Modbus.Register(6, 0) = Val(ValidateTextbox(TxtCIGain.Text))
             Modbus.UpdateOnce(6)
             If WaitForSendOk(6) Then StatusBar.Text = "CI Gain Written" Else StatusBar.Text = "CI Gain Write Error"
@@ -324,7 +324,7 @@ Partial Public Class frmMain
 
         If TxtCTrigger.Text <> CStr(C_Trigger) Then
             Thread.Sleep(Tim)
-            X = Modbus.PresetSingleRegister(6, Current_Slave_ID, 9, 10)
+            Modbus.PresetSingleRegister(6, Current_Slave_ID, 9, 10)
             Modbus.Register(6, 0) = Val(ValidateTextbox(TxtCTrigger.Text))
             Modbus.UpdateOnce(6)
             If WaitForSendOk(6) Then StatusBar.Text = "C trigger Written" Else StatusBar.Text = "C trigger Write Error"
@@ -332,7 +332,7 @@ Partial Public Class frmMain
 
         If TxtFltTimeCnst.Text <> CStr(Flt_Time_Cnst) Then
             Thread.Sleep(Tim)
-            X = Modbus.PresetSingleRegister(6, Current_Slave_ID, 10, 10)
+            Modbus.PresetSingleRegister(6, Current_Slave_ID, 10, 10)
             Modbus.Register(6, 0) = Val(ValidateTextbox(TxtFltTimeCnst.Text))
             Modbus.UpdateOnce(6)
             If WaitForSendOk(6) Then StatusBar.Text = "Flt Time Written" Else StatusBar.Text = "Flt Time Write Error"
@@ -347,7 +347,7 @@ Partial Public Class frmMain
         OneTwoByteArray = BitConverter.ToInt16(OneByteArray, 0)
         If OneTwoByteArray <> PFA_Gain_n_I_Mul Then
             Thread.Sleep(Tim)
-            X = Modbus.PresetSingleRegister(6, Current_Slave_ID, 11, 10)
+            Modbus.PresetSingleRegister(6, Current_Slave_ID, 11, 10)
             Modbus.Register(6, 0) = OneTwoByteArray
             Modbus.UpdateOnce(6)
             If WaitForSendOk(6) Then StatusBar.Text = "PFA & Input Multipler Written" Else StatusBar.Text = "PFA & Input Multipler Write Error"
@@ -356,14 +356,14 @@ Partial Public Class frmMain
 
         If TxtEncPPR.Text <> CStr(ENC_PPR) Then
             Thread.Sleep(Tim)
-            X = Modbus.PresetSingleRegister(6, Current_Slave_ID, 13, 10)
+            Modbus.PresetSingleRegister(6, Current_Slave_ID, 13, 10)
             Modbus.Register(6, 0) = Val(ValidateTextbox(TxtEncPPR.Text))
             Modbus.UpdateOnce(6)
             If WaitForSendOk(6) Then StatusBar.Text = "Encoder PPR Written" Else StatusBar.Text = "Encoder PPR Write Error"
         End If
         If TxtMPoles.Text <> CStr(M_Poles) Then
             Thread.Sleep(Tim)
-            X = Modbus.PresetSingleRegister(6, Current_Slave_ID, 14, 10)
+            Modbus.PresetSingleRegister(6, Current_Slave_ID, 14, 10)
             Modbus.Register(6, 0) = Val(ValidateTextbox(TxtMPoles.Text))
             Modbus.UpdateOnce(6)
             If WaitForSendOk(6) Then StatusBar.Text = "Motor Poles Written" Else StatusBar.Text = "Motor Poles Write Error"
@@ -375,7 +375,7 @@ Partial Public Class frmMain
             Thread.Sleep(Tim)
             ' The request is set up with the old ID before Current_Slave_ID takes the new value,
             ' so this write still goes to the old address.
-            X = Modbus.PresetSingleRegister(6, Current_Slave_ID, 12, 10)
+            Modbus.PresetSingleRegister(6, Current_Slave_ID, 12, 10)
             Current_Slave_ID = Val(ValidateTextbox(TxtSLVAddr.Text))
             Modbus.Register(6, 0) = Current_Slave_ID
             Modbus.UpdateOnce(6)

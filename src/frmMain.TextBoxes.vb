@@ -208,7 +208,7 @@ Partial Public Class frmMain
                 Modbus.UpdateDisable(2)
                 ' Handle 5 is set up for one register at &H2000 on Current_Slave_ID first, then
                 ' its single register is filled and sent once.
-                X = Modbus.PresetSingleRegister(5, Current_Slave_ID, &H2000, &H1)
+                Modbus.PresetSingleRegister(5, Current_Slave_ID, &H2000, &H1)
                 ' Speed is integer-divided by 14 before it goes into the register: 4000 gives 285,
                 ' 1000 gives 71; the text was clamped to 15 to 4000 above, so 15 gives 1.
                 Modbus.Register(5, 0) = Val(ValidateTextbox(TxtMotionSpeed.Text)) \ 14
@@ -230,7 +230,7 @@ Partial Public Class frmMain
                 Modbus.UpdateDisable(2)
                 ' Same sequence as the speed write, but to &H2001 and with the value sent
                 ' unscaled.
-                X = Modbus.PresetSingleRegister(5, Current_Slave_ID, &H2001, &H1)
+                Modbus.PresetSingleRegister(5, Current_Slave_ID, &H2001, &H1)
                 Modbus.Register(5, 0) = Val(ValidateTextbox(TxtMotionAcceleration.Text))
                 Modbus.UpdateOnce(5)
                 WaitForSendOk(5)
