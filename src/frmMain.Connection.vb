@@ -121,7 +121,7 @@ Partial Public Class frmMain
         btnReadParams_Click(Nothing, Nothing)
 
         ' Handle 2 is the repeating status block that is decoded under e.handle = 2 below.
-        Modbus.UpdateEnable(2) 'read  drive status
+        Modbus.UpdateEnable(HoldingReadGroup) 'read  drive status
     End Sub
 
     Private Sub Modbus_ResultError(ByVal sender As Object, ByVal e As _DMbaxpEvents_ResultErrorEvent) Handles Modbus.ResultError
@@ -147,25 +147,25 @@ Partial Public Class frmMain
 
 
         'read all parameters
-        If (e.handle = 1) Then
+        If (e.handle = HoldingReadAllGroup) Then
 
             ' Block 1 holds registers 0–14 in this fixed order. Changing the order changes which
             ' text box gets which gain.
-            PP_Gain = Modbus.Register(1, 0) ' PP_GAIN
-            PFF_Gain = Modbus.Register(1, 1) 'PFF_GAIN
-            PD_Gain = Modbus.Register(1, 2) 'PD_GAIN
-            PV_Gain = Modbus.Register(1, 3) 'PV_GAIN
-            IV_Gain = Modbus.Register(1, 4) 'IV_GAIN
-            DV_Gain = Modbus.Register(1, 5) 'DV_GAIN
-            C_Limit = Modbus.Register(1, 6) 'C_LIMIT
-            CP_Gain = Modbus.Register(1, 7) 'CP_GAIN
-            CI_Gain = Modbus.Register(1, 8) 'CI_GAIN
-            C_Trigger = Modbus.Register(1, 9) 'C_TRIGGER
-            Flt_Time_Cnst = Modbus.Register(1, 10) 'FLT_TIME_CNST
-            PFA_Gain_n_I_Mul = Modbus.Register(1, 11) 'PFA_GAIN,I_MUL
-            Slave_Addr_Read = Modbus.Register(1, 12) 'SLAVE_ADDR
-            ENC_PPR = Modbus.Register(1, 13) 'ENC_PPR
-            M_Poles = Modbus.Register(1, 14) '14 M_POLES
+            PP_Gain = Modbus.Register(HoldingReadAllGroup, 0) ' PP_GAIN
+            PFF_Gain = Modbus.Register(HoldingReadAllGroup, 1) 'PFF_GAIN
+            PD_Gain = Modbus.Register(HoldingReadAllGroup, 2) 'PD_GAIN
+            PV_Gain = Modbus.Register(HoldingReadAllGroup, 3) 'PV_GAIN
+            IV_Gain = Modbus.Register(HoldingReadAllGroup, 4) 'IV_GAIN
+            DV_Gain = Modbus.Register(HoldingReadAllGroup, 5) 'DV_GAIN
+            C_Limit = Modbus.Register(HoldingReadAllGroup, 6) 'C_LIMIT
+            CP_Gain = Modbus.Register(HoldingReadAllGroup, 7) 'CP_GAIN
+            CI_Gain = Modbus.Register(HoldingReadAllGroup, 8) 'CI_GAIN
+            C_Trigger = Modbus.Register(HoldingReadAllGroup, 9) 'C_TRIGGER
+            Flt_Time_Cnst = Modbus.Register(HoldingReadAllGroup, 10) 'FLT_TIME_CNST
+            PFA_Gain_n_I_Mul = Modbus.Register(HoldingReadAllGroup, 11) 'PFA_GAIN,I_MUL
+            Slave_Addr_Read = Modbus.Register(HoldingReadAllGroup, 12) 'SLAVE_ADDR
+            ENC_PPR = Modbus.Register(HoldingReadAllGroup, 13) 'ENC_PPR
+            M_Poles = Modbus.Register(HoldingReadAllGroup, 14) '14 M_POLES
 
 
             TxtPP_Gain.Text = PP_Gain '0 Proportional Gain "PPGain"
@@ -193,20 +193,20 @@ Partial Public Class frmMain
             EncoderCounts = ENC_PPR 'set to default
 
             'disable bulk of parameters once all have been read also it helps to conserve bandwidth and cpu load
-            Modbus.UpdateDisable(1)
+            Modbus.UpdateDisable(HoldingReadAllGroup)
         End If
 
         'auto drive status update (heartbeat)
-        If (e.handle = 2) Then
+        If (e.handle = HoldingReadGroup) Then
             '6=d1 current Target Position Command 15:0 in Pulses Current Target Position Command 31:16 in Pulses
             LastSlaveId = Current_Slave_ID
-            MotionStatus = Modbus.Register(2, 4) '4 D1 Go Go - 1 = RUN 2 = STOP 3 = E-STOP 4 = IDLE
-            PosError = Modbus.Register(2, 5) '5 Current Position Error in Pulse Counts
+            MotionStatus = Modbus.Register(HoldingReadGroup, 4) '4 D1 Go Go - 1 = RUN 2 = STOP 3 = E-STOP 4 = IDLE
+            PosError = Modbus.Register(HoldingReadGroup, 5) '5 Current Position Error in Pulse Counts
 
             ' Register 7 is the high word and register 6 the low word. The And 65535 mask keeps a
             ' negative low value from spreading its sign bits over the high word. Example: 7=1,
             ' 6=-1 gives 65536 Or 65535 = 131071.
-            CurrentPosition = CLng(Modbus.Register(2, 7)) << 16 Or Modbus.Register(2, 6) And 65535 '6 Current Position command in Pulse counts
+            CurrentPosition = CLng(Modbus.Register(HoldingReadGroup, 7)) << 16 Or Modbus.Register(HoldingReadGroup, 6) And 65535 '6 Current Position command in Pulse counts
             'Error MsgBox : Does not translate to 4000 when the "Current Position" goes to 4000 from 0 !?
             'temporary solution
             'Start
@@ -217,9 +217,9 @@ Partial Public Class frmMain
             End If
             'End 
 
-            Speed = Modbus.Register(2, 9) * 28.6 '9 Current Speed
-            Encoder = Modbus.Register(2, 8) '8 A0 Current Encoder Value (0-EncoderCounts 0)
-            Current = Modbus.Register(2, 10) * 3.90625 '10 A1 Motor Booster Current Current
+            Speed = Modbus.Register(HoldingReadGroup, 9) * 28.6 '9 Current Speed
+            Encoder = Modbus.Register(HoldingReadGroup, 8) '8 A0 Current Encoder Value (0-EncoderCounts 0)
+            Current = Modbus.Register(HoldingReadGroup, 10) * 3.90625 '10 A1 Motor Booster Current Current
 
             'while motor is turning - change appearence of D1 button "STOP" mode
             If (PreviousMotionStatus <> MotionStatus) Then
@@ -332,7 +332,7 @@ Partial Public Class frmMain
             End If
 
             'detect drive error and report
-            If Modbus.Register(2, 12) = 4 Then 'drive has error
+            If Modbus.Register(HoldingReadGroup, 12) = 4 Then 'drive has error
                 ' In register 12, only the value 4 counts as a drive error.
                 ErrorState = True
             Else
@@ -342,7 +342,7 @@ Partial Public Class frmMain
             If ErrorState = True Then
 
                 'disable all functions in case of error to avoid confusion
-                Modbus.UpdateDisable(2) 'disable heartbeat
+                Modbus.UpdateDisable(HoldingReadGroup) 'disable heartbeat
                 ' Polling is stopped before the modal dialog so later status replies cannot raise
                 ' it again. Nothing after the dialog restarts handle 2.
                 grpParams.Enabled = False
@@ -369,15 +369,15 @@ Partial Public Class frmMain
         End If
 
         'WRITE OK
-        If e.handle = 5 Then
+        If e.handle = WriteHoldingSingleGroup Then
             ' This handler only sets these flags. Nothing in it clears them.
-            SendOk(5) = True
+            SendOk(WriteHoldingSingleGroup) = True
         End If
         If e.handle = 6 Then
             SendOk(6) = True
         End If
-        If e.handle = 10 Then
-            SendOk(10) = True
+        If e.handle = DigitalGroup Then
+            SendOk(DigitalGroup) = True
         End If
         If e.handle = 20 Then
             SendOk(20) = True
@@ -425,7 +425,7 @@ Partial Public Class frmMain
     ''' </summary>
     Private Sub ReadParameters()
         If Modbus.IsConnected = True Then
-            Modbus.UpdateEnable(1)
+            Modbus.UpdateEnable(HoldingReadAllGroup)
         Else
             If StartupFinished Then
                 MsgBox("Not Connected", vbCritical)

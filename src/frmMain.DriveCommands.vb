@@ -38,7 +38,7 @@ Partial Public Class frmMain
             ' A write follows this pattern: define the request, load the value into index 0, send
             ' it once, then wait. The read groups are paused so the write is not mixed with
             ' polling, and they are re-enabled whether or not it was acknowledged.
-            PresetSingleRegister(WriteHoldingSingleGroup, Current_Slave_ID, 8196, 1)
+            PresetSingleRegister(WriteHoldingSingleGroup, Current_Slave_ID, Start_Stop, 1)
             Modbus.Register(WriteHoldingSingleGroup, 0) = 5
             UpdateOnce(WriteHoldingSingleGroup)
             WaitForSendOk(WriteHoldingSingleGroup)
@@ -64,14 +64,14 @@ Partial Public Class frmMain
 
             ' Polling for groups 1 and 2 stays off while their requests are rebuilt for the new
             ' address.
-            UpdateDisable(1)
-            UpdateDisable(2)
+            UpdateDisable(HoldingReadAllGroup)
+            UpdateDisable(HoldingReadGroup)
 
             'Make sure any changes in the dropdown list of slave addresses are immediately reflected to other modbus commands
             Current_Slave_ID = CByte(CmbSlaveAddress.SelectedIndex + 1)
 
-            ReadHoldingRegisters(1, Current_Slave_ID, 0, 15, 500)
-            ReadHoldingRegisters(2, Current_Slave_ID, 8192, 13, RefreshDelay)
+            ReadHoldingRegisters(HoldingReadAllGroup, Current_Slave_ID, 0, 15, 500)
+            ReadHoldingRegisters(HoldingReadGroup, Current_Slave_ID, Start_position, 13, RefreshDelay)
 
             ' Zeroing first means no values from the previous drive stay on screen before the new
             ' read.
@@ -111,8 +111,8 @@ Partial Public Class frmMain
             TxtMPoles_Validated(Nothing, Nothing)
 
 
-            UpdateEnable(1)
-            UpdateEnable(2)
+            UpdateEnable(HoldingReadAllGroup)
+            UpdateEnable(HoldingReadGroup)
 
             ' Parameters are read from the new drive after polling has resumed.
             btnReadParams_Click(Nothing, Nothing)
@@ -152,8 +152,8 @@ Partial Public Class frmMain
             lblSlaveSearchDisplay.Text = "Query Slave Add. 1"
 
             'Disable all modbus transactions
-            UpdateDisable(1)
-            UpdateDisable(2)
+            UpdateDisable(HoldingReadAllGroup)
+            UpdateDisable(HoldingReadGroup)
 
             cmbAvailableSlaves.Items.Clear()
 
@@ -205,7 +205,7 @@ Partial Public Class frmMain
             Next
 
             'Enable all modbus transactions
-            UpdateEnable(2)
+            UpdateEnable(HoldingReadGroup)
 
         End If 'If Connection successful, search for available slaves
 
@@ -251,11 +251,11 @@ Partial Public Class frmMain
         If StartupFinished = True Then
             RefreshDelay = CInt(Val(CmbPollDelay.SelectedItem))
 
-            UpdateDisable(2)
+            UpdateDisable(HoldingReadGroup)
 
-            ReadHoldingRegisters(2, Current_Slave_ID, 8192, 13, RefreshDelay)
+            ReadHoldingRegisters(HoldingReadGroup, Current_Slave_ID, Start_position, 13, RefreshDelay)
 
-            UpdateEnable(2)
+            UpdateEnable(HoldingReadGroup)
 
             StatusBar.Text = "Refresh delay changed to " + RefreshDelay.ToString
         End If
@@ -524,8 +524,8 @@ Partial Public Class frmMain
             GrpModbus.Location = New Point(5, 507)
 
             'Disable modbus streaming
-            UpdateDisable(1)
-            UpdateDisable(2)
+            UpdateDisable(HoldingReadAllGroup)
+            UpdateDisable(HoldingReadGroup)
 
             BtnMotionSequencer.Text = "Configuration Mode"
             Me.Enabled = True

@@ -136,11 +136,11 @@ Partial Public Class frmMain
 
         ' Channel 1 polls the 15 parameter registers 0 to 14 every 500, which are the addresses
         ' btnWriteParams writes to. Channel 2 polls 13 registers from 0x2000 at the poll delay.
-        Modbus.ReadHoldingRegisters(1, Current_Slave_ID, 0, 15, 500)
-        Modbus.UpdateEnable(1)
+        Modbus.ReadHoldingRegisters(HoldingReadAllGroup, Current_Slave_ID, 0, 15, 500)
+        Modbus.UpdateEnable(HoldingReadAllGroup)
 
-        Modbus.ReadHoldingRegisters(2, Current_Slave_ID, &H2000, 13, RefreshDelay)
-        Modbus.UpdateEnable(2)
+        Modbus.ReadHoldingRegisters(HoldingReadGroup, Current_Slave_ID, Start_position, 13, RefreshDelay)
+        Modbus.UpdateEnable(HoldingReadGroup)
 
         btnConnect.Select()
 
@@ -192,13 +192,13 @@ Partial Public Class frmMain
         ' delay.
         Current_Slave_ID = 3
 
-        Modbus.ReadHoldingRegisters(1, Current_Slave_ID, 0, 15, 500)
-        Modbus.UpdateEnable(1)
+        Modbus.ReadHoldingRegisters(HoldingReadAllGroup, Current_Slave_ID, 0, 15, 500)
+        Modbus.UpdateEnable(HoldingReadAllGroup)
 
         RefreshDelay = 10
 
-        Modbus.ReadHoldingRegisters(2, Current_Slave_ID, &H2000, 13, RefreshDelay)
-        Modbus.UpdateEnable(2)
+        Modbus.ReadHoldingRegisters(HoldingReadGroup, Current_Slave_ID, Start_position, 13, RefreshDelay)
+        Modbus.UpdateEnable(HoldingReadGroup)
     End Sub
     ''' <summary>
     ''' Keeps only digits, '-' and '.', then lets Val read up to the first character it cannot use.
@@ -242,8 +242,8 @@ Partial Public Class frmMain
         ' Both polling channels stop so that only the single-register request on channel 6 runs
         ' during the writes. They are started again at the end even if some writes reported
         ' errors.
-        Modbus.UpdateDisable(1)
-        Modbus.UpdateDisable(2)
+        Modbus.UpdateDisable(HoldingReadAllGroup)
+        Modbus.UpdateDisable(HoldingReadGroup)
 
 
         Dim OneByteArray(2) As Byte
@@ -391,8 +391,8 @@ Partial Public Class frmMain
         End If
 
         Thread.Sleep(Tim)
-        Modbus.UpdateEnable(1)
-        Modbus.UpdateEnable(2)
+        Modbus.UpdateEnable(HoldingReadAllGroup)
+        Modbus.UpdateEnable(HoldingReadGroup)
 
         grpParams.Enabled = True
         GrpModbus.Enabled = True

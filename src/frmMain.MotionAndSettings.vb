@@ -38,41 +38,41 @@ Partial Public Class frmMain
             ' Each register takes the same steps on handle 5: preset one register at the address,
             ' fill Register(5, 0), send once, then block in WaitForSendOk. The steps run in
             ' sequence whatever WaitForSendOk returns.
-            Modbus.PresetSingleRegister(5, Current_Slave_ID, 8192, 1)
+            Modbus.PresetSingleRegister(WriteHoldingSingleGroup, Current_Slave_ID, Motion_Speed, 1)
             ' Speed is sent as the text value, 15 to 4000, divided by 14 with integer division:
             ' 4000 gives 285 and 100 gives 7.
-            Modbus.Register(5, 0) = CShort(CInt(Val(ValidateTextbox(TxtMotionSpeed.Text)) \ 14))
-            Modbus.UpdateOnce(5)
-            WaitForSendOk(5)
+            Modbus.Register(WriteHoldingSingleGroup, 0) = CShort(CInt(Val(ValidateTextbox(TxtMotionSpeed.Text)) \ 14))
+            Modbus.UpdateOnce(WriteHoldingSingleGroup)
+            WaitForSendOk(WriteHoldingSingleGroup)
 
-            Modbus.PresetSingleRegister(5, Current_Slave_ID, 8193, 1)
+            Modbus.PresetSingleRegister(WriteHoldingSingleGroup, Current_Slave_ID, Motion_Acceleration, 1)
             ' Acceleration is sent unscaled, 0 to 500.
-            Modbus.Register(5, 0) = CShort(Val(ValidateTextbox(TxtMotionAcceleration.Text)))
-            Modbus.UpdateOnce(5)
-            WaitForSendOk(5)
+            Modbus.Register(WriteHoldingSingleGroup, 0) = CShort(Val(ValidateTextbox(TxtMotionAcceleration.Text)))
+            Modbus.UpdateOnce(WriteHoldingSingleGroup)
+            WaitForSendOk(WriteHoldingSingleGroup)
 
-            Modbus.PresetSingleRegister(5, Current_Slave_ID, 8194, 1)
+            Modbus.PresetSingleRegister(WriteHoldingSingleGroup, Current_Slave_ID, 8194, 1)
             ' The low word goes to 8194 and the high word to 8195.
-            Modbus.Register(5, 0) = V1
-            Modbus.UpdateOnce(5)
-            WaitForSendOk(5)
+            Modbus.Register(WriteHoldingSingleGroup, 0) = V1
+            Modbus.UpdateOnce(WriteHoldingSingleGroup)
+            WaitForSendOk(WriteHoldingSingleGroup)
 
-            Modbus.PresetSingleRegister(5, Current_Slave_ID, 8195, 1)
-            Modbus.Register(5, 0) = V2
-            Modbus.UpdateOnce(5)
-            WaitForSendOk(5)
+            Modbus.PresetSingleRegister(WriteHoldingSingleGroup, Current_Slave_ID, 8195, 1)
+            Modbus.Register(WriteHoldingSingleGroup, 0) = V2
+            Modbus.UpdateOnce(WriteHoldingSingleGroup)
+            WaitForSendOk(WriteHoldingSingleGroup)
 
             ' 8196 is written last, after speed, acceleration and both target words; it gets 6
             ' when DoMotionAbsoluteFlag is set and 0 otherwise, and BtnSetHome_Click writes 7 to
             ' the same register.
-            Modbus.PresetSingleRegister(5, Current_Slave_ID, 8196, 1)
+            Modbus.PresetSingleRegister(WriteHoldingSingleGroup, Current_Slave_ID, Start_Stop, 1)
             If DoMotionAbsoluteFlag Then
-                Modbus.Register(5, 0) = 6
+                Modbus.Register(WriteHoldingSingleGroup, 0) = 6
             Else
-                Modbus.Register(5, 0) = 0
+                Modbus.Register(WriteHoldingSingleGroup, 0) = 0
             End If
-            Modbus.UpdateOnce(5)
-            WaitForSendOk(5)
+            Modbus.UpdateOnce(WriteHoldingSingleGroup)
+            WaitForSendOk(WriteHoldingSingleGroup)
 
         End If
     End Sub
@@ -128,11 +128,11 @@ Partial Public Class frmMain
         ' each move; the other motion buttons do the same.
         ChkTestMode.Checked = False
         If IsConnected() And MotionStatus = 4 Then
-            Modbus.PresetSingleRegister(5, Current_Slave_ID, 8196, 1)
-            Modbus.Register(5, 0) = 7
+            Modbus.PresetSingleRegister(WriteHoldingSingleGroup, Current_Slave_ID, Start_Stop, 1)
+            Modbus.Register(WriteHoldingSingleGroup, 0) = 7
 
-            Modbus.UpdateOnce(5)
-            WaitForSendOk(5)
+            Modbus.UpdateOnce(WriteHoldingSingleGroup)
+            WaitForSendOk(WriteHoldingSingleGroup)
         End If
     End Sub
 

@@ -205,16 +205,16 @@ Partial Public Class frmMain
             If Modbus.IsConnected Then
                 ' Handle 2 stays disabled from before this write until WaitForSendOk returns. Keep
                 ' UpdateEnable after the wait so handle 2 resumes only once handle 5 has sent.
-                Modbus.UpdateDisable(2)
+                Modbus.UpdateDisable(HoldingReadGroup)
                 ' Handle 5 is set up for one register at &H2000 on Current_Slave_ID first, then
                 ' its single register is filled and sent once.
-                Modbus.PresetSingleRegister(5, Current_Slave_ID, &H2000, &H1)
+                Modbus.PresetSingleRegister(WriteHoldingSingleGroup, Current_Slave_ID, Motion_Speed, &H1)
                 ' Speed is integer-divided by 14 before it goes into the register: 4000 gives 285,
                 ' 1000 gives 71; the text was clamped to 15 to 4000 above, so 15 gives 1.
-                Modbus.Register(5, 0) = Val(ValidateTextbox(TxtMotionSpeed.Text)) \ 14
-                Modbus.UpdateOnce(5)
-                WaitForSendOk(5)
-                Modbus.UpdateEnable(2)
+                Modbus.Register(WriteHoldingSingleGroup, 0) = Val(ValidateTextbox(TxtMotionSpeed.Text)) \ 14
+                Modbus.UpdateOnce(WriteHoldingSingleGroup)
+                WaitForSendOk(WriteHoldingSingleGroup)
+                Modbus.UpdateEnable(HoldingReadGroup)
             End If
             TxtMotionSpeed.SelectAll()
         End If
@@ -227,14 +227,14 @@ Partial Public Class frmMain
             TxtMotionAcceleration_Validated(Nothing, Nothing)
             ' When the link is down nothing is sent; the text is still selected below.
             If Modbus.IsConnected Then
-                Modbus.UpdateDisable(2)
+                Modbus.UpdateDisable(HoldingReadGroup)
                 ' Same sequence as the speed write, but to &H2001 and with the value sent
                 ' unscaled.
-                Modbus.PresetSingleRegister(5, Current_Slave_ID, &H2001, &H1)
-                Modbus.Register(5, 0) = Val(ValidateTextbox(TxtMotionAcceleration.Text))
-                Modbus.UpdateOnce(5)
-                WaitForSendOk(5)
-                Modbus.UpdateEnable(2)
+                Modbus.PresetSingleRegister(WriteHoldingSingleGroup, Current_Slave_ID, Motion_Acceleration, &H1)
+                Modbus.Register(WriteHoldingSingleGroup, 0) = Val(ValidateTextbox(TxtMotionAcceleration.Text))
+                Modbus.UpdateOnce(WriteHoldingSingleGroup)
+                WaitForSendOk(WriteHoldingSingleGroup)
+                Modbus.UpdateEnable(HoldingReadGroup)
             End If
             TxtMotionAcceleration.SelectAll()
         End If
