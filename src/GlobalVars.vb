@@ -2,7 +2,7 @@ Module GlobalVars
 
     Public comm As New CommManager()
     Public X As Long, Y As Long, fnum As Long, Z As Long, a As Long
-    Public I As ULong
+    Public GraphOffset As ULong
 
     Public PortsList As String, tempstring As String, Got As String, CoMin As String, sTrIn As String, StrFinal As String
     Public PageSize As Integer

@@ -179,12 +179,12 @@ Partial Public Class frmMain
             TxtCIGain.Text = CI_Gain
             TxtCTrigger.Text = C_Trigger
             TxtFltTimeCnst.Text = Flt_Time_Cnst '10 "VelFltTimeCnst"
-            Dim aca As Byte()
+            Dim PfaGainAndIMulBytes As Byte()
             ' Register 11 packs two values. On little-endian Windows, byte 0 is the low byte (PFA
             ' gain) and byte 1 the high byte (I_MUL). Example: 0x0A05 gives PFA 5 and IMul 10.
-            aca = BitConverter.GetBytes(PFA_Gain_n_I_Mul)
-            TxtPFAGain.Text = aca(0) '11  "AccGain"
-            TxtIMul.Text = aca(1) '11 "IMulGain
+            PfaGainAndIMulBytes = BitConverter.GetBytes(PFA_Gain_n_I_Mul)
+            TxtPFAGain.Text = PfaGainAndIMulBytes(0) '11  "AccGain"
+            TxtIMul.Text = PfaGainAndIMulBytes(1) '11 "IMulGain
             TxtSLVAddr.Text = Slave_Addr_Read
             TxtEncPPR.Text = ENC_PPR
             TxtMPoles.Text = M_Poles
@@ -305,19 +305,19 @@ Partial Public Class frmMain
 
                     StreamDataCount += 1
                 Else 'if max count from combobox is reached reset the StreamDataCount and start storing again
-                    Dim myi As Integer
+                    Dim SampleIndex As Integer
                     StreamDataCount = 0
-                    For myi = 0 To Val(cmbGraphOfflineReading.SelectedItem) - 1
+                    For SampleIndex = 0 To Val(cmbGraphOfflineReading.SelectedItem) - 1
                         'check if for number of graph fields
-                        Chart1.Series(0).Points.AddXY(I, StreamPosError(myi))
+                        Chart1.Series(0).Points.AddXY(GraphOffset, StreamPosError(SampleIndex))
 
-                        Chart1.Series(1).Points.AddXY(I, StreamEncoder(myi))
-                        Chart1.Series(2).Points.AddXY(I, StreamCurrent(myi))
-                        Chart1.Series(3).Points.AddXY(I, StreamSpeed(myi))
+                        Chart1.Series(1).Points.AddXY(GraphOffset, StreamEncoder(SampleIndex))
+                        Chart1.Series(2).Points.AddXY(GraphOffset, StreamCurrent(SampleIndex))
+                        Chart1.Series(3).Points.AddXY(GraphOffset, StreamSpeed(SampleIndex))
 
-                        I += 1   'increase offset
+                        GraphOffset += 1   'increase offset
 
-                        If I > 1000 Then
+                        If GraphOffset > 1000 Then
                             Chart1.Series(0).Points.RemoveAt(0)
 
                             Chart1.Series(1).Points.RemoveAt(0)
@@ -404,13 +404,13 @@ Partial Public Class frmMain
         cmbComPorts.Items.Clear()
         Dim PortList() As String
         PortList = SerialPort.GetPortNames()
-        Dim i As String
-        For Each i In PortList
+        Dim PortName As String
+        For Each PortName In PortList
             ' Only one trailing lowercase "c" is removed. Other names are listed as returned.
-            If Mid(i, Len(i), 1) = "c" Then
-                i = Mid(i, 1, Len(i) - 1)
+            If Mid(PortName, Len(PortName), 1) = "c" Then
+                PortName = Mid(PortName, 1, Len(PortName) - 1)
             End If
-            cmbComPorts.Items.Add(i)
+            cmbComPorts.Items.Add(PortName)
         Next
     End Sub
 

@@ -72,25 +72,25 @@ Partial Public Class frmMain
         End If
 
         ' Each series gets one point at -300 and one at +300, then 2001 zeros (0 To 2000
-        ' inclusive), so 2003 points per series. All of them use the current value of I, which is
-        ' set to 2000 only afterwards.
-        Chart1.Series(0).Points.AddXY(I, -300)
-        Chart1.Series(1).Points.AddXY(I, -300)
-        Chart1.Series(2).Points.AddXY(I, -300)
-        Chart1.Series(3).Points.AddXY(I, -300)
-        Chart1.Series(0).Points.AddXY(I, +300)
-        Chart1.Series(1).Points.AddXY(I, +300)
-        Chart1.Series(2).Points.AddXY(I, +300)
-        Chart1.Series(3).Points.AddXY(I, +300)
+        ' inclusive), so 2003 points per series. All of them use the current value of GraphOffset,
+        ' which is set to 2000 only afterwards.
+        Chart1.Series(0).Points.AddXY(GraphOffset, -300)
+        Chart1.Series(1).Points.AddXY(GraphOffset, -300)
+        Chart1.Series(2).Points.AddXY(GraphOffset, -300)
+        Chart1.Series(3).Points.AddXY(GraphOffset, -300)
+        Chart1.Series(0).Points.AddXY(GraphOffset, +300)
+        Chart1.Series(1).Points.AddXY(GraphOffset, +300)
+        Chart1.Series(2).Points.AddXY(GraphOffset, +300)
+        Chart1.Series(3).Points.AddXY(GraphOffset, +300)
 
 
         For PointIndex As Integer = 0 To 2000
-            Chart1.Series(0).Points.AddXY(I, 0)
-            Chart1.Series(1).Points.AddXY(I, 0)
-            Chart1.Series(2).Points.AddXY(I, 0)
-            Chart1.Series(3).Points.AddXY(I, 0)
+            Chart1.Series(0).Points.AddXY(GraphOffset, 0)
+            Chart1.Series(1).Points.AddXY(GraphOffset, 0)
+            Chart1.Series(2).Points.AddXY(GraphOffset, 0)
+            Chart1.Series(3).Points.AddXY(GraphOffset, 0)
         Next
-        I = 2000
+        GraphOffset = 2000
         WriteFlag = False
 
         Chart1.ChartAreas(0).AxisX.MajorGrid.LineColor = Color.DimGray
@@ -246,8 +246,8 @@ Partial Public Class frmMain
         Modbus.UpdateDisable(HoldingReadGroup)
 
 
-        Dim OneByteArray(2) As Byte
-        Dim OneTwoByteArray As Int16
+        Dim PfaGainAndIMulBytes(2) As Byte
+        Dim PfaGainAndIMul As Int16
 
         Tim = 1
         ' Text is compared with the last value read, as strings, so any difference in text such as
@@ -341,14 +341,14 @@ Partial Public Class frmMain
         ' Register 11 packs two bytes: PFA gain in the low byte, input multiplier in the high
         ' byte, for example 5 and 2 give 0x0205 = 517. Only the first two of the three bytes are
         ' read. Both boxes were clamped to 0 to 255 above, so each fits its byte.
-        ReDim OneByteArray(2)
-        OneByteArray(0) = Val(TxtPFAGain.Text)
-        OneByteArray(1) = Val(TxtIMul.Text)
-        OneTwoByteArray = BitConverter.ToInt16(OneByteArray, 0)
-        If OneTwoByteArray <> PFA_Gain_n_I_Mul Then
+        ReDim PfaGainAndIMulBytes(2)
+        PfaGainAndIMulBytes(0) = Val(TxtPFAGain.Text)
+        PfaGainAndIMulBytes(1) = Val(TxtIMul.Text)
+        PfaGainAndIMul = BitConverter.ToInt16(PfaGainAndIMulBytes, 0)
+        If PfaGainAndIMul <> PFA_Gain_n_I_Mul Then
             Thread.Sleep(Tim)
             Modbus.PresetSingleRegister(6, Current_Slave_ID, 11, 10)
-            Modbus.Register(6, 0) = OneTwoByteArray
+            Modbus.Register(6, 0) = PfaGainAndIMul
             Modbus.UpdateOnce(6)
             If WaitForSendOk(6) Then StatusBar.Text = "PFA & Input Multipler Written" Else StatusBar.Text = "PFA & Input Multipler Write Error"
         End If

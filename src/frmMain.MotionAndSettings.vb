@@ -12,21 +12,21 @@ Partial Public Class frmMain
     ''' form-level DoMotionAbsoluteFlag, so every caller must set that flag first.
     ''' </summary>
     Private Sub DoMotion(Steps As String)
-        Dim Vals() As Byte
-        Dim V1 As Short
-        Dim V2 As Short
+        Dim TargetBytes() As Byte
+        Dim LowWord As Short
+        Dim HighWord As Short
 
         ' Val reads the leading number and CInt rounds half to even, so "12.5" gives 12; text
         ' outside the Int32 range raises before the error handler below is set.
-        Dim Z As Integer = CInt(Val(Steps))
+        Dim Target As Integer = CInt(Val(Steps))
         ' The 32-bit target is split into low and high 16-bit words, low first on Windows: 100000
-        ' is 0x000186A0, giving V1 = -31072 (0x86A0) and V2 = 1, while -100 gives V1 = -100 and V2
-        ' = -1.
-        Vals = BitConverter.GetBytes(Z)
-        V1 = BitConverter.ToInt16(Vals, 0)
-        V2 = BitConverter.ToInt16(Vals, 2)
+        ' is 0x000186A0, giving LowWord = -31072 (0x86A0) and HighWord = 1, while -100 gives
+        ' LowWord = -100 and HighWord = -1.
+        TargetBytes = BitConverter.GetBytes(Target)
+        LowWord = BitConverter.ToInt16(TargetBytes, 0)
+        HighWord = BitConverter.ToInt16(TargetBytes, 2)
 
-        StatusBar.Text = "M " & Z & " : " & V1 & "," & V2 & "  --  " & Hex(V1) & "," & Hex(V2)
+        StatusBar.Text = "M " & Target & " : " & LowWord & "," & HighWord & "  --  " & Hex(LowWord) & "," & Hex(HighWord)
 
         On Error Resume Next
         ' Writes happen only when connected, MotionStatus is 4 and the form is not closing; And
@@ -53,12 +53,12 @@ Partial Public Class frmMain
 
             Modbus.PresetSingleRegister(WriteHoldingSingleGroup, Current_Slave_ID, 8194, 1)
             ' The low word goes to 8194 and the high word to 8195.
-            Modbus.Register(WriteHoldingSingleGroup, 0) = V1
+            Modbus.Register(WriteHoldingSingleGroup, 0) = LowWord
             Modbus.UpdateOnce(WriteHoldingSingleGroup)
             WaitForSendOk(WriteHoldingSingleGroup)
 
             Modbus.PresetSingleRegister(WriteHoldingSingleGroup, Current_Slave_ID, 8195, 1)
-            Modbus.Register(WriteHoldingSingleGroup, 0) = V2
+            Modbus.Register(WriteHoldingSingleGroup, 0) = HighWord
             Modbus.UpdateOnce(WriteHoldingSingleGroup)
             WaitForSendOk(WriteHoldingSingleGroup)
 
@@ -243,12 +243,12 @@ Partial Public Class frmMain
             Handles SaveSettingsToFileToolStripMenuItem.Click
         ' Graph updating is switched off while the file dialog is open and switched back on only
         ' if it was on before.
-        Dim a As Boolean = False
+        Dim GraphWasEnabled As Boolean = False
         If ChkEnableGraph.Checked Then
             ChkEnableGraph.Checked = False
-            a = True
+            GraphWasEnabled = True
         Else
-            a = False
+            GraphWasEnabled = False
         End If
         Dim s As String = ""
 
@@ -276,17 +276,17 @@ Partial Public Class frmMain
         If SaveDlg.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
             If SaveTextToFile(s, SaveDlg.FileName) Then StatusBar.Text = "File Saved Successfully" Else StatusBar.Text = "Error in saving file, check path for permissions."
         End If
-        If a Then ChkEnableGraph.Checked = True
+        If GraphWasEnabled Then ChkEnableGraph.Checked = True
     End Sub
 
     Private Sub OpenSettingsFileToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles _
         OpenSettingsFileToolStripMenuItem.Click
-        Dim a As Boolean = False
+        Dim GraphWasEnabled As Boolean = False
         If ChkEnableGraph.Checked Then
             ChkEnableGraph.Checked = False
-            a = True
+            GraphWasEnabled = True
         Else
-            a = False
+            GraphWasEnabled = False
         End If
 
         OpenDlg.Filter = "Examplesoft Modbus Servo Tuner Files (*.rht)|*.rht"
@@ -359,7 +359,7 @@ Partial Public Class frmMain
             Next
 
         End If
-        If a Then ChkEnableGraph.Checked = True
+        If GraphWasEnabled Then ChkEnableGraph.Checked = True
     End Sub
 
     ''' <summary>
@@ -401,38 +401,38 @@ Partial Public Class frmMain
     Private Sub cmbPositionErrScale_SelectedIndexChanged(sender As Object, e As EventArgs) Handles _
         cmbPositionErrScale.SelectedIndexChanged
         lblErrorScale.Text = cmbPositionErrScale.SelectedItem.ToString
-        Dim a As String = lblErrorScale.Text
+        Dim ScaleText As String = lblErrorScale.Text
         ' Takes the text after " X": for "Scale X5", IndexOf gives 5 and Mid from 8 returns "5",
         ' which Val turns into 5.
-        a = Mid(a, a.IndexOf(" X") + 3)
-        PosErrorMul = Val(a)
+        ScaleText = Mid(ScaleText, ScaleText.IndexOf(" X") + 3)
+        PosErrorMul = Val(ScaleText)
         SaveSettings()
     End Sub
 
     Private Sub cmbEncoderPosScale_SelectedIndexChanged(sender As Object, e As EventArgs) Handles _
         cmbEncoderPosScale.SelectedIndexChanged
         lblEncoderScale.Text = cmbEncoderPosScale.SelectedItem.ToString
-        Dim a As String = lblEncoderScale.Text
-        a = Mid(a, a.IndexOf(" X") + 3)
-        EncoderMul = Val(a)
+        Dim ScaleText As String = lblEncoderScale.Text
+        ScaleText = Mid(ScaleText, ScaleText.IndexOf(" X") + 3)
+        EncoderMul = Val(ScaleText)
         SaveSettings()
     End Sub
 
     Private Sub cmbCurrentScale_SelectedIndexChanged(sender As Object, e As EventArgs) Handles _
         cmbCurrentScale.SelectedIndexChanged
         lblCurrentScale.Text = cmbCurrentScale.SelectedItem.ToString
-        Dim a As String = lblCurrentScale.Text
-        a = Mid(a, a.IndexOf(" X") + 3)
-        CurrentMul = Val(a)
+        Dim ScaleText As String = lblCurrentScale.Text
+        ScaleText = Mid(ScaleText, ScaleText.IndexOf(" X") + 3)
+        CurrentMul = Val(ScaleText)
         SaveSettings()
     End Sub
 
     Private Sub cmbSpeedScale_SelectedIndexChanged(sender As Object, e As EventArgs) Handles _
         cmbSpeedScale.SelectedIndexChanged
         lblSpeedScale.Text = cmbSpeedScale.SelectedItem.ToString
-        Dim a As String = lblSpeedScale.Text
-        a = Mid(a, a.IndexOf(" X") + 3)
-        SpeedMul = Val(a)
+        Dim ScaleText As String = lblSpeedScale.Text
+        ScaleText = Mid(ScaleText, ScaleText.IndexOf(" X") + 3)
+        SpeedMul = Val(ScaleText)
         SaveSettings()
     End Sub
 
