@@ -244,8 +244,8 @@ Partial Public Class frmMain
         ' Graph updating is switched off while the file dialog is open and switched back on only
         ' if it was on before.
         Dim GraphWasEnabled As Boolean = False
-        If ChkEnableGraph.Checked Then
-            ChkEnableGraph.Checked = False
+        If chkEnableGraph.Checked Then
+            chkEnableGraph.Checked = False
             GraphWasEnabled = True
         Else
             GraphWasEnabled = False
@@ -276,14 +276,14 @@ Partial Public Class frmMain
         If SaveDlg.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
             If SaveTextToFile(s, SaveDlg.FileName) Then StatusBar.Text = "File Saved Successfully" Else StatusBar.Text = "Error in saving file, check path for permissions."
         End If
-        If GraphWasEnabled Then ChkEnableGraph.Checked = True
+        If GraphWasEnabled Then chkEnableGraph.Checked = True
     End Sub
 
     Private Sub OpenSettingsFileToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles _
         OpenSettingsFileToolStripMenuItem.Click
         Dim GraphWasEnabled As Boolean = False
-        If ChkEnableGraph.Checked Then
-            ChkEnableGraph.Checked = False
+        If chkEnableGraph.Checked Then
+            chkEnableGraph.Checked = False
             GraphWasEnabled = True
         Else
             GraphWasEnabled = False
@@ -359,7 +359,7 @@ Partial Public Class frmMain
             Next
 
         End If
-        If GraphWasEnabled Then ChkEnableGraph.Checked = True
+        If GraphWasEnabled Then chkEnableGraph.Checked = True
     End Sub
 
     ''' <summary>
@@ -488,7 +488,7 @@ Partial Public Class frmMain
                 _sData = _sData & "0" & vbNewLine
             End If
 
-            If ChkEnableGraph.Checked Then
+            If chkEnableGraph.Checked Then
                 _sData = _sData & "EnableGraph=1" & vbNewLine
             Else
                 _sData = _sData & "EnableGraph=0" & vbNewLine
@@ -605,10 +605,10 @@ Partial Public Class frmMain
 
             ElseIf ThisString.Contains("EnableGraph") Then
                 DataStr = Trim(Mid(ThisString, ThisString.IndexOf("=") + 2))
-                If Val(DataStr) = 1 Then ChkEnableGraph.Checked = True Else ChkEnableGraph.Checked = False
+                If Val(DataStr) = 1 Then chkEnableGraph.Checked = True Else chkEnableGraph.Checked = False
             ElseIf ThisString.Contains("EnableGraph") Then
                 DataStr = Trim(Mid(ThisString, ThisString.IndexOf("=") + 2))
-                If Val(DataStr) = 1 Then ChkEnableGraph.Checked = True Else ChkEnableGraph.Checked = False
+                If Val(DataStr) = 1 Then chkEnableGraph.Checked = True Else chkEnableGraph.Checked = False
             ElseIf ThisString.Contains("ShowError") Then
                 DataStr = Trim(Mid(ThisString, ThisString.IndexOf("=") + 2))
                 If Val(DataStr) = 1 Then ChkShowError.Checked = True Else ChkShowError.Checked = False
